@@ -1,0 +1,2 @@
+Public Class Resources
+End Class
