@@ -22,15 +22,15 @@ Public Class DisplayLayout_Config
             Add_Control_Handler(C)
         Next
 
-        l_Header.Text = Resources.Header_Config
-        l_Label3.Text = Resources.Label_MC_Address
+        l_Header.Text = My.Resources.Header_Config
+        l_Label3.Text = My.Resources.Label_MC_Address
         ' Numbers assigned to Text rely on implicit conversion to String.
         l_Value3.Text = 50
-        l_Label4.Text = Resources.Label_LocoAddress
+        l_Label4.Text = My.Resources.Label_LocoAddress
         l_Value4.Text = 3
-        l_Label5.Text = Resources.Label_LocoAddrAuto
+        l_Label5.Text = My.Resources.Label_LocoAddrAuto
         l_Value5.Text = "(✓)"
-        l_Label6.Text = Resources.Label_Brightness
+        l_Label6.Text = My.Resources.Label_Brightness
         l_Value6.Text = 8
     End Sub
 End Class

@@ -11,6 +11,7 @@ Public Class frm_Calibration
     Port.Connect()
     Port.Send("<RC>")
     isActive = False
+    Timer1.Start()
     AddKeyDownHandler(Me)
   End Sub
   Private Sub AddKeyDownHandler(ByRef Control As Control)
@@ -76,7 +77,7 @@ Public Class frm_Calibration
   Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
     If isActive = False Then
       Port.Connect()
-      Port.Send("<RA>")
+      Port.Send("<RC>")
     Else
       Me.Timer1.Stop()
     End If

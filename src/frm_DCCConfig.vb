@@ -16,6 +16,7 @@ Public Class frm_DCCConfig
         Port.Connect()
         Port.Send("<RA>")
         isActive = False
+        Timer1.Start()
 
         AddKeyDownHandler(Me)
 

@@ -215,9 +215,9 @@ Public Class frm_DisplayConfig
     Private Sub cb_LayoutType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_LayoutType.SelectedIndexChanged
 
         Select Case cb_LayoutType.SelectedIndex
-            Case DisplayPage.DisplayLayout_e.Medium
+            Case DisplayPage.DisplayLayout_e.Small
                 Set_Parameter(My.Resources.Value & " 1", My.Resources.Value & " 2", My.Resources.Value & " 3", My.Resources.Value & " 4", My.Resources.Value & " 5", My.Resources.Value & " 6")
-            Case DisplayPage.DisplayLayout_e.Large_Mini
+            Case DisplayPage.DisplayLayout_e.Medium
                 Set_Parameter(My.Resources.ValueMain, My.Resources.ValueSub)
             Case DisplayPage.DisplayLayout_e.Large
                 Set_Parameter(My.Resources.ValueMain)

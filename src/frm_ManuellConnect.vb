@@ -51,12 +51,12 @@ Public Class frm_ManuellConnect
             Port.Close()
             ' The port is stored closed; opening it here only proves it can be opened at 250000
             ' baud, 8N1.
-            USB_Port = Port
+            MainGlobal.USB_Port = Port
             IsTT = ComboBoxType.Text.Contains("TT")
             Me.Close()
         Catch exe As Exception
             ' Clearing on failure keeps an earlier port from surviving a failed test.
-            USB_Port = Nothing
+            MainGlobal.USB_Port = Nothing
             MsgBox(exe.Message,MsgBoxStyle.ApplicationModal)
         End Try
 

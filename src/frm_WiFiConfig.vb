@@ -7,6 +7,7 @@ Public Class frm_WiFiConfig
         Port.Connect()
         Port.Send("<RW>")
         isActive = False
+        Timer1.Start()
 
         AddKeyDownHandler(Me)
     End Sub

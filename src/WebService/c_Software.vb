@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 Namespace WebService
 Public Class c_SolderaWebservice
-    Public Shared WebServiceUrl As String = "https://webservice.example/psp/"
+    Public Shared WebServiceUrl As String = If(Environment.GetEnvironmentVariable("CYNOVAN_WEBSERVICE_URL"), "https://webservice.example/psp/")
 End Class
 Public Class c_Software
     Public Shared WebServiceUrl As String = c_SolderaWebservice.WebServiceUrl & "software"
