@@ -141,7 +141,13 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub cmd_ToolUpdate_Click(sender As Object, e As EventArgs) Handles cmd_ToolUpdate.Click
-        If ToolUpdateUrl IsNot Nothing Then Process.Start(ToolUpdateUrl)
+        If ToolUpdateUrl Is Nothing Then Exit Sub
+        Try
+            Process.Start(ToolUpdateUrl)
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono cannot shell-execute an address; the desktop's opener takes it there.
+            Process.Start("xdg-open", ToolUpdateUrl)
+        End Try
     End Sub
 
     ''' <summary>
