@@ -27,6 +27,7 @@ Public Class StandIn
     Public Shared Function Isolate() As String
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "cynovan-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
+        CynoVan.MainGlobal.USB_Port = Nothing
         Environment.SetEnvironmentVariable("CYNOVAN_WEBSERVICE_URL", "http://127.0.0.1:8777/psp/")
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder)
         For Each Firmware As String In Directory.GetFiles(Path.GetTempPath(), "SOLDERA_MeasureCar_*.pfw")
@@ -39,6 +40,16 @@ Public Class StandIn
         Dim Stand As New StandIn(Root("stubs", "car", "bin", "Debug", "net48", "Car.exe"), Kind & " " & PortName)
         Assert.True(Gui.Until(Function() File.Exists(PortName)), "the car's port did not appear")
         Return Stand
+    End Function
+
+    ''' <summary>
+    ''' Opens the main window and presses its Connect button, as a user does.
+    ''' </summary>
+    Public Shared Function Connect() As CynoVan.frm_Main
+        Dim Main As New CynoVan.frm_Main
+        Main.Show()
+        Main.cmd_Connect.PerformClick()
+        Return Main
     End Function
 
     Public Shared Function WebService(Optional DataFolder As String = Nothing) As StandIn
