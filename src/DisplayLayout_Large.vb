@@ -56,14 +56,14 @@ Public Class DisplayLayout_Large
         l_Unit_Extra.Text = UnitExtra
         p_Border_Left.Width = LeftBorder
 
-        ' When isSign is True the sign label is collapsed to zero width and cleared. Otherwise it
-        ' shows "-" at 9 px wide.
+        ' When isSign is True the sign label shows "-" at 9 px wide. Otherwise it is collapsed to
+        ' zero width and cleared.
         If isSign = True Then
-            l_Sign.Width = 0
-            l_Sign.Text = ""
-        Else
             l_Sign.Width = 9
             l_Sign.Text = "-"
+        Else
+            l_Sign.Width = 0
+            l_Sign.Text = ""
         End If
 
     End Sub

@@ -73,14 +73,14 @@ Public Class DisplayLayout_Medium
         l_Unit.Text = Unit
         l_Unit_Extra.Text = UnitExtra
         p_Border_Left.Width = LeftBorder
-        ' When isSign is True, the minus label is emptied and set to width 0. When it is False, it
-        ' shows "-" at width 9.
+        ' When isSign is True, the minus label shows "-" at width 9. When it is False, it is
+        ' emptied and set to width 0.
         If isSign Then
-            l_Sign.Width = 0
-            l_Sign.Text = ""
-        Else
             l_Sign.Width = 9
             l_Sign.Text = "-"
+        Else
+            l_Sign.Width = 0
+            l_Sign.Text = ""
         End If
     End Sub
 

@@ -141,11 +141,11 @@ Public Class DisplayPage
       End If
       ' Small shows all six values, Medium the first two as main and sub, Large only the first;
       ' the other layouts receive none.
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_1 = (value)
-      ElseIf DisplayLayout.GetType Is GetType(DisplayLayout_Medium) Then
+      ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Medium) Then
         CType(DisplayLayout, DisplayLayout_Medium).Parameter_Main = (value)
-      ElseIf DisplayLayout.GetType Is GetType(DisplayLayout_Large) Then
+      ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Large) Then
         CType(DisplayLayout, DisplayLayout_Large).Parameter_Main = (value)
       End If
     End Set
@@ -162,9 +162,9 @@ Public Class DisplayPage
       Else
         _ParameterType2 = ParameterType_e.EMPTY
       End If
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_2 = (value)
-      ElseIf DisplayLayout.GetType Is GetType(DisplayLayout_Medium) Then
+      ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Medium) Then
         CType(DisplayLayout, DisplayLayout_Medium).Parameter_Sub = (value)
       End If
     End Set
@@ -184,7 +184,7 @@ Public Class DisplayPage
       Else
         _ParameterType3 = ParameterType_e.EMPTY
       End If
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_3 = (value)
       End If
     End Set
@@ -201,7 +201,7 @@ Public Class DisplayPage
       Else
         _ParameterType4 = ParameterType_e.EMPTY
       End If
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_4 = (value)
       End If
     End Set
@@ -218,7 +218,7 @@ Public Class DisplayPage
       Else
         _ParameterType5 = ParameterType_e.EMPTY
       End If
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_5 = (value)
       End If
     End Set
@@ -235,7 +235,7 @@ Public Class DisplayPage
       Else
         _ParameterType6 = ParameterType_e.EMPTY
       End If
-      If DisplayLayout.GetType Is GetType(DisplayLayout_Small) Then
+      If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
         CType(DisplayLayout, DisplayLayout_Small).Parameter_6 = (value)
       End If
     End Set

@@ -37,6 +37,7 @@ Public Class USB_Port
                 If Not SerialPort.IsOpen Then
                     SerialPort.Open()
                     If SerialPort.IsOpen Then
+                        Abort = False
                         Thread = New Thread(AddressOf Receive)
                         Thread.Start()
 

@@ -61,9 +61,9 @@ Public Class frm_DCCConfig
                     Loco_Address = Convert.ToUInt16(Line.Substring(5, 4), 16)
                     Loco_Address_Auto = Convert.ToByte(Line.Substring(9, 2), 16)
 
-                    Me.num_DCC_Address.Value = DCC_Address
-                    ' NumericUpDown throws outside Minimum..Maximum; an out-of-range loco address
-                    ' keeps the shown value.
+                    ' NumericUpDown throws outside Minimum..Maximum; an out-of-range address keeps
+                    ' the shown value.
+                    If DCC_Address >= Me.num_DCC_Address.Minimum And DCC_Address <= num_DCC_Address.Maximum Then Me.num_DCC_Address.Value = DCC_Address
                     If Loco_Address >= Me.num_Lok_Address.Minimum And Loco_Address <= num_Lok_Address.Maximum Then Me.num_Lok_Address.Value = Loco_Address
                     chk_Lok_Address_Auto.Checked = Loco_Address_Auto
 

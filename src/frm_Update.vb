@@ -231,10 +231,10 @@ Public Class frm_Update
     Private Sub cmd_Update_Click(sender As Object, e As EventArgs) Handles cmd_Update.Click
 
         If My.Computer.FileSystem.FileExists(txt_Firmware.Text) Then
-            Dim input = New FileStream(txt_Firmware.Text, FileMode.Open)
-            ReDim UpdateData(input.Length - 1)
-            input.Read(UpdateData, 0, input.Length)
-            input.Close()
+            Using input As New FileStream(txt_Firmware.Text, FileMode.Open, FileAccess.Read)
+                ReDim UpdateData(input.Length - 1)
+                input.Read(UpdateData, 0, input.Length)
+            End Using
 
             pb_UpdateState.Maximum = UpdateData.Count / 264
             pb_UpdateState.Value = 0
@@ -366,6 +366,7 @@ Public Class frm_Update
                         resp.Close()
                         txt_Firmware.Text = localName
                     Catch ex As Exception
+                        Throw
                     End Try
                 End If
 

@@ -62,6 +62,21 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
+    Public Sub PortReadsAgainAfterItWasDisconnected()
+        Using Car = StandIn.Car("H0"), Main = StandIn.Connect()
+            Dim Port As New USB_Port(MainGlobal.USB_Port)
+            Dim Lines As New Concurrent.ConcurrentQueue(Of String)
+            AddHandler Port.ReceivePacket, Sub(Line) Lines.Enqueue(Line)
+            Assert.True(Port.Connect())
+            Port.Disconnect(0)
+            Assert.True(Port.Connect())
+            Port.Send("<RA>")
+            Assert.True(Gui.Until(Function() Lines.Any(Function(l) l.StartsWith("A"))))
+            Port.Disconnect(0)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnpluggingTheCarDisconnects()
         Dim Car = StandIn.Car("H0")
         Using Main = StandIn.Connect()

@@ -1,8 +1,8 @@
 Imports CynoVan
 
 ''' <summary>
-''' The car's dialogs read the car stand-in when they open and write it on Set; each is opened
-''' again, its window slow to appear, so that only the dialog's retry can read the car.
+''' The car's dialogs read the car stand-in when they open and write it on Set; each window is
+''' slow to appear, so that only the dialog's retry can read the car.
 ''' </summary>
 Public Class DeviceTests
     Private ReadOnly Folder As String = StandIn.Isolate()
@@ -15,7 +15,7 @@ Public Class DeviceTests
     Public Sub WiFiIsReadAndWritten()
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect()
             Dim WiFi As New frm_WiFiConfig(MainGlobal.USB_Port)
-            WiFi.Show()
+            Gui.ShowLate(WiFi)
             Assert.True(Gui.Until(Function() Unpadded(WiFi.txt_AP_SSID) = "MeasureCar-H0"))
             Assert.Equal("12345678", Unpadded(WiFi.txt_AP_Password))
             Assert.True(WiFi.chk_AutoChannel.Checked)
@@ -30,8 +30,7 @@ Public Class DeviceTests
             Assert.True(Gui.Until(Function() Car.Log.Contains("flags 4B")))
 
             WiFi = New frm_WiFiConfig(MainGlobal.USB_Port)
-            Threading.Thread.Sleep(500)
-            WiFi.Show()
+            Gui.ShowLate(WiFi)
             Assert.True(Gui.Until(Function() Unpadded(WiFi.txt_Station_SSID) = "Home"))
             Assert.Equal({"Layout", "12345678", "secret99"}, {Unpadded(WiFi.txt_AP_SSID), Unpadded(WiFi.txt_AP_Password), Unpadded(WiFi.txt_Station_Password)})
             Assert.Equal(11, WiFi.num_AP_Channel.Value)
@@ -45,7 +44,7 @@ Public Class DeviceTests
     Public Sub DccAddressesAreReadAndWritten()
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect()
             Dim Dcc As New frm_DCCConfig(MainGlobal.USB_Port)
-            Dcc.Show()
+            Gui.ShowLate(Dcc)
             Assert.True(Gui.Until(Function() Dcc.num_DCC_Address.Value = 3))
             Assert.True(Dcc.chk_Lok_Address_Auto.Checked)
             Dcc.num_DCC_Address.Value = 50
@@ -54,8 +53,7 @@ Public Class DeviceTests
             Dcc.cmd_Set.PerformClick()
 
             Dcc = New frm_DCCConfig(MainGlobal.USB_Port)
-            Threading.Thread.Sleep(500)
-            Dcc.Show()
+            Gui.ShowLate(Dcc)
             Assert.True(Gui.Until(Function() Dcc.num_DCC_Address.Value = 50))
             Assert.Equal(1234, Dcc.num_Lok_Address.Value)
             Assert.False(Dcc.chk_Lok_Address_Auto.Checked)
@@ -64,17 +62,25 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub DccAddressOutsideTheFieldsRangeLeavesTheRestLoaded()
+        Using Dcc As New frm_DCCConfig(Nothing)
+            Dcc._Port_ReceivePacket("A000004D200")
+            Assert.Equal({3D, 1234D}, {Dcc.num_DCC_Address.Value, Dcc.num_Lok_Address.Value})
+            Assert.False(Dcc.chk_Lok_Address_Auto.Checked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WheelFactorIsWrittenAndReadNegativeToo()
         Using Car = StandIn.Car("TT"), Main = StandIn.Connect()
             Dim Calibration As New frm_Calibration(MainGlobal.USB_Port)
-            Calibration.Show()
+            Gui.ShowLate(Calibration)
             Calibration.num_WheelRim_Factor.Value = -10
             Calibration.cmd_Set.PerformClick()
             Assert.True(Gui.Until(Function() Car.Log.Contains("<WCF6> -> wheel factor -10")))
 
             Calibration = New frm_Calibration(MainGlobal.USB_Port)
-            Threading.Thread.Sleep(500)
-            Calibration.Show()
+            Gui.ShowLate(Calibration)
             Assert.True(Gui.Until(Function() Calibration.num_WheelRim_Factor.Value = -10))
             Calibration.Close()
         End Using
@@ -84,7 +90,7 @@ Public Class DeviceTests
     Public Sub DisplayPagesAreReadWrittenAndPaged()
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect()
             Dim Display As New frm_DisplayConfig(MainGlobal.USB_Port)
-            Display.Show()
+            Gui.ShowLate(Display)
             Assert.True(Gui.Until(Function() Display.cb_Value1.SelectedIndex = 5 AndAlso Display.cmd_NextPage.Text = ">"))
             Assert.Equal(8, Display.cb_Value2.SelectedIndex)
             Assert.IsType(Of DisplayLayout_Medium)(Display.CurrentPage.Panel3.Controls(0))

@@ -31,6 +31,28 @@ Public Class DisplayTests
     End Sub
 
     <Fact>
+    Public Sub OnlySignedValuesGetAMinusSign()
+        Using Display As New frm_DisplayConfig(Nothing)
+            Display.Show()
+            For Each Size As Layout In {Layout.Medium, Layout.Large}
+                Display.cb_LayoutType.SelectedIndex = Size
+                Dim Sign As Control = Display.CurrentPage.Panel3.Controls(0).Controls.Find("l_Sign", True).Single()
+                Display.cb_Value1.SelectedIndex = DisplayPage.ParameterType_e.SLOPEX
+                Assert.Equal("-", Sign.Text)
+                Display.cb_Value1.SelectedIndex = DisplayPage.ParameterType_e.SPEED_CMS
+                Assert.Equal("", Sign.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PageWithoutALayoutKeepsItsValues()
+        Dim Page As New DisplayPage(4, Layout.Empty, DisplayPage.ParameterType_e.VOLTAGE, 0, 0, 0, 0, DisplayPage.ParameterType_e._End_)
+        Assert.Equal(DisplayPage.ParameterType_e.VOLTAGE, Page.ParameterType1)
+        Assert.Equal(DisplayPage.ParameterType_e.EMPTY, Page.ParameterType6)
+    End Sub
+
+    <Fact>
     Public Sub LocoFunctionPreviewShowsItsHeaderAndPassesClicksOn()
         Using Display As New frm_DisplayConfig(Nothing)
             Display.Show()

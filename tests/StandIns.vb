@@ -101,6 +101,16 @@ Public Module Gui
     End Function
 
     ''' <summary>
+    ''' Shows a car's dialog half a second after it was made, when the reply to its first request
+    ''' has come and been dropped, so that its retry reads the car: under Mono a reply that comes
+    ''' while the window is still being made runs on the port's thread, beside the test.
+    ''' </summary>
+    Public Sub ShowLate(Dialog As Form)
+        Threading.Thread.Sleep(500)
+        Dialog.Show()
+    End Sub
+
+    ''' <summary>
     ''' While it lives, answers every message box with the button Reply ("Yes", "No", "OK") and keeps
     ''' the texts that the boxes showed.
     ''' </summary>

@@ -11,11 +11,14 @@ Public Class UpdateTests
     Public Sub ChosenFirmwareIsWrittenAndTheCarStartsAgain()
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect()
             Dim Update As New frm_Update(MainGlobal.USB_Port)
-            Update.Show()
+            Gui.ShowLate(Update)
             Assert.True(Gui.Until(Function() Update.cmd_Update.Enabled))
             Assert.Equal({"1.2", "1.2.0.0", "1.0.4"}, {Update.txt_BootVersion.Text, Update.txt_MainFirmware.Text, Update.txt_DisplayFirmware.Text})
             Update.txt_Firmware.Text = Firmware
-            Update.cmd_Update.PerformClick()
+            ' Another program holds the file open for reading; the update reads it all the same.
+            Using Viewer As New FileStream(Firmware, FileMode.Open, FileAccess.Read, FileShare.Read)
+                Update.cmd_Update.PerformClick()
+            End Using
             Assert.Equal(3, Update.pb_UpdateState.Maximum)
             Assert.True(Gui.Until(Function() Update.IsDisposed, 20))
             Assert.Contains("page 2 (", Car.Log)
@@ -28,20 +31,20 @@ Public Class UpdateTests
     Public Sub FactoryResetRestoresTheDefaults()
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect(), Answers As New Gui.Answers("Yes")
             Dim Dcc As New frm_DCCConfig(MainGlobal.USB_Port)
-            Dcc.Show()
+            Gui.ShowLate(Dcc)
             Assert.True(Gui.Until(Function() Dcc.num_DCC_Address.Value = 3))
             Dcc.num_DCC_Address.Value = 77
             Dcc.cmd_Set.PerformClick()
 
             Dim Update As New frm_Update(MainGlobal.USB_Port)
-            Update.Show()
+            Gui.ShowLate(Update)
             Assert.True(Gui.Until(Function() Update.cmd_FactoryReset.Enabled))
             Update.cmd_FactoryReset.PerformClick()
             Assert.True(Gui.Until(Function() Update.IsDisposed, 20))
             Assert.Equal({CynoVan.My.Resources.FactoryReset}, Answers.Texts)
 
             Dcc = New frm_DCCConfig(MainGlobal.USB_Port)
-            Dcc.Show()
+            Gui.ShowLate(Dcc)
             Assert.True(Gui.Until(Function() Dcc.num_DCC_Address.Value = 3))
             Assert.Contains("DCC address 77", Car.Log)
             Dcc.Close()
@@ -56,7 +59,7 @@ Public Class UpdateTests
         Settings.firmware_H0_path = Firmware
         Using Car = StandIn.Car("H0"), Main = StandIn.Connect(), Answers As New Gui.Answers("No")
             Dim Update As New frm_Update(MainGlobal.USB_Port)
-            Update.Show()
+            Gui.ShowLate(Update)
             Assert.Equal(Firmware, Update.txt_Firmware.Text)
             Assert.True(Gui.Until(Function() Update.cmd_Update.Enabled))
             Gui.Until(Function() Answers.Texts.Any(), 1)
