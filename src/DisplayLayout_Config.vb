@@ -17,7 +17,7 @@ Public Class DisplayLayout_Config
         OnClick(e)
     End Sub
 
-    Private Sub DisplayLayout_LocoFunction_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub DisplayLayout_Config_Load(sender As Object, e As EventArgs) Handles Me.Load
         For Each C As Control In Controls
             Add_Control_Handler(C)
         Next

@@ -97,7 +97,7 @@ Public Class DisplayLayout_Large
     ''' <summary>
     ''' Hooking is done at Load, after the designer has built all child controls.
     ''' </summary>
-    Private Sub DisplayLayout_231_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub DisplayLayout_Large_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         'add callback to all childs
         For Each elements As Control In Me.Controls

@@ -113,7 +113,7 @@ Public Class DisplayLayout_Medium
     ''' Runs once per Load, and each pass adds handlers again. Calling this a second time would
     ''' raise Click more than once per click.
     ''' </summary>
-    Private Sub DisplayLayout_231_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DisplayLayout_Medium_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         For Each ctrl As Control In Controls
             Add_Control_Handler(ctrl)
         Next
