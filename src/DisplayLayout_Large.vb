@@ -111,9 +111,9 @@ Public Class DisplayLayout_Large
     Property Parameter_Main As DisplayPage.ParameterType_e
         Set(ByVal Parameter As DisplayPage.ParameterType_e)
 
-            ' Values of 17 or more are not kept; they fall back to EMPTY, which clears the whole
+            ' Values from _End_ up are not kept; they fall back to EMPTY, which clears the whole
             ' tile.
-            If Parameter < 17 Then
+            If Parameter < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_Main = Parameter
             Else
                 _Parameter_Main = DisplayPage.ParameterType_e.EMPTY

@@ -126,9 +126,9 @@ Public Class DisplayLayout_Medium
             Return _Parameter_Main
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            ' Values above 16 fall back to EMPTY. Negative values pass this check and reach Case
+            ' Values above LOKADDR fall back to EMPTY. Negative values pass this check and reach Case
             ' Else, which leaves the labels showing the previous parameter.
-            If CInt(value) > 16 Then
+            If value > DisplayPage.ParameterType_e.LOKADDR Then
                 _Parameter_Main = DisplayPage.ParameterType_e.EMPTY
             Else
                 _Parameter_Main = value
@@ -186,9 +186,9 @@ Public Class DisplayLayout_Medium
             Return _Parameter_Sub
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            ' Uses the same 16 limit and fallback as Parameter_Main, so both lines accept the same
+            ' Uses the same limit and fallback as Parameter_Main, so both lines accept the same
             ' range.
-            If CInt(value) > 16 Then
+            If value > DisplayPage.ParameterType_e.LOKADDR Then
                 _Parameter_Sub = DisplayPage.ParameterType_e.EMPTY
             Else
                 _Parameter_Sub = value

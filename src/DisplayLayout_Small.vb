@@ -112,9 +112,9 @@ Public Class DisplayLayout_Small
             Return _Parameter_1
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            ' Values of 17 or more are stored as EMPTY, so the getter then returns EMPTY rather
+            ' Values from _End_ up are stored as EMPTY, so the getter then returns EMPTY rather
             ' than the value passed in.
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_1 = value
             Else
                 _Parameter_1 = DisplayPage.ParameterType_e.EMPTY
@@ -130,7 +130,7 @@ Public Class DisplayLayout_Small
             Return _Parameter_2
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_2 = value
             Else
                 _Parameter_2 = DisplayPage.ParameterType_e.EMPTY
@@ -145,7 +145,7 @@ Public Class DisplayLayout_Small
             Return _Parameter_3
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_3 = value
             Else
                 _Parameter_3 = DisplayPage.ParameterType_e.EMPTY
@@ -160,7 +160,7 @@ Public Class DisplayLayout_Small
             Return _Parameter_4
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_4 = value
             Else
                 _Parameter_4 = DisplayPage.ParameterType_e.EMPTY
@@ -175,7 +175,7 @@ Public Class DisplayLayout_Small
             Return _Parameter_5
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_5 = value
             Else
                 _Parameter_5 = DisplayPage.ParameterType_e.EMPTY
@@ -190,7 +190,7 @@ Public Class DisplayLayout_Small
             Return _Parameter_6
         End Get
         Set(value As DisplayPage.ParameterType_e)
-            If value < 17 Then
+            If value < DisplayPage.ParameterType_e._End_ Then
                 _Parameter_6 = value
             Else
                 _Parameter_6 = DisplayPage.ParameterType_e.EMPTY

@@ -66,15 +66,15 @@ Public Class frm_DisplayConfig
             Dim DisplayParameter6 As Byte = Convert.ToByte(Line.Substring(15, 2), 16)
 
             ' Disable Bound Value
-            If DisplayType >= 7 Then DisplayType = 0
+            If DisplayType >= DisplayPage.DisplayLayout_e._End_ Then DisplayType = 0
             ' The value lists hold 17 entries (0 to 16) and the layout list holds 7, so
             ' out-of-range bytes fall back to index 0 instead of making SelectedIndex throw.
-            If DisplayParameter1 >= 17 Then DisplayParameter1 = 0
-            If DisplayParameter2 >= 17 Then DisplayParameter2 = 0
-            If DisplayParameter3 >= 17 Then DisplayParameter3 = 0
-            If DisplayParameter4 >= 17 Then DisplayParameter4 = 0
-            If DisplayParameter5 >= 17 Then DisplayParameter5 = 0
-            If DisplayParameter6 >= 17 Then DisplayParameter6 = 0
+            If DisplayParameter1 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter1 = 0
+            If DisplayParameter2 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter2 = 0
+            If DisplayParameter3 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter3 = 0
+            If DisplayParameter4 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter4 = 0
+            If DisplayParameter5 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter5 = 0
+            If DisplayParameter6 >= DisplayPage.ParameterType_e._End_ Then DisplayParameter6 = 0
 
             ' Demo Display Configuration
             If CurenntDisplayIndex = DisplayID Then ' Verifide Display Index
@@ -306,7 +306,7 @@ Public Class frm_DisplayConfig
     ''' </summary>
     Private Sub frm_DisplayConfig_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Set VIEW Layout
-        cb_LayoutType.SelectedIndex = 2
+        cb_LayoutType.SelectedIndex = DisplayPage.DisplayLayout_e.Medium
     End Sub
 
     ' Event Previous Page
