@@ -17,7 +17,7 @@ Class SingleAssemblyComponentResourceManager
     End Sub
 
     ''' <summary>
-    ''' Rule: only one set is stored per culture. If another thread stored one first, the new set is
+    ''' Only one set is stored per culture. If another thread stored one first, the new set is
     ''' disposed and the caller's reference is replaced with the stored one.
     ''' </summary>
     Private Shared Sub AddResourceSet(ByRef localResourceSets As Hashtable, culture As CultureInfo, ByRef rs As ResourceSet)
