@@ -88,7 +88,7 @@ Public Class DisplayPage
     End Get
     Set(value As DisplayLayout_e)
       If value < DisplayLayout_e._End_ Then
-        _Display_Layout_Type = (value)
+        _Display_Layout_Type = value
       Else
         _Display_Layout_Type = DisplayLayout_e.Empty
       End If
@@ -142,11 +142,11 @@ Public Class DisplayPage
       ' Small shows all six values, Medium the first two as main and sub, Large only the first;
       ' the other layouts receive none.
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_1 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_1 = value
       ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Medium) Then
-        CType(DisplayLayout, DisplayLayout_Medium).Parameter_Main = (value)
+        CType(DisplayLayout, DisplayLayout_Medium).Parameter_Main = value
       ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Large) Then
-        CType(DisplayLayout, DisplayLayout_Large).Parameter_Main = (value)
+        CType(DisplayLayout, DisplayLayout_Large).Parameter_Main = value
       End If
     End Set
   End Property
@@ -163,9 +163,9 @@ Public Class DisplayPage
         _ParameterType2 = ParameterType_e.EMPTY
       End If
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_2 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_2 = value
       ElseIf DisplayLayout?.GetType Is GetType(DisplayLayout_Medium) Then
-        CType(DisplayLayout, DisplayLayout_Medium).Parameter_Sub = (value)
+        CType(DisplayLayout, DisplayLayout_Medium).Parameter_Sub = value
       End If
     End Set
   End Property
@@ -185,7 +185,7 @@ Public Class DisplayPage
         _ParameterType3 = ParameterType_e.EMPTY
       End If
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_3 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_3 = value
       End If
     End Set
   End Property
@@ -202,7 +202,7 @@ Public Class DisplayPage
         _ParameterType4 = ParameterType_e.EMPTY
       End If
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_4 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_4 = value
       End If
     End Set
   End Property
@@ -219,7 +219,7 @@ Public Class DisplayPage
         _ParameterType5 = ParameterType_e.EMPTY
       End If
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_5 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_5 = value
       End If
     End Set
   End Property
@@ -236,7 +236,7 @@ Public Class DisplayPage
         _ParameterType6 = ParameterType_e.EMPTY
       End If
       If DisplayLayout?.GetType Is GetType(DisplayLayout_Small) Then
-        CType(DisplayLayout, DisplayLayout_Small).Parameter_6 = (value)
+        CType(DisplayLayout, DisplayLayout_Small).Parameter_6 = value
       End If
     End Set
   End Property

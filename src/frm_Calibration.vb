@@ -44,8 +44,7 @@ Public Class frm_Calibration
           ' fits the -128..127 range of the up-down control.
           Dim u As Byte = Convert.ToByte(Line.Substring(1, 2), 16)
 
-          Dim s As Object = IIf(u < 128, u, u - 256)
-          Me.num_WheelRim_Factor.Value = s
+          Me.num_WheelRim_Factor.Value = IIf(u < 128, u, u - 256)
           isActive = True
           Me.Timer1.Stop()
 

@@ -26,7 +26,7 @@ Public Class c_Software
     Public Shared Function GetSoftware(id As String) As c_Software
         Dim req As System.Net.WebRequest
         Dim res As System.Net.HttpWebResponse
-        req = System.Net.WebRequest.Create(String.Format("{0}", WebServiceUrl))
+        req = System.Net.WebRequest.Create(WebServiceUrl)
         res = req.GetResponse()
         Dim r As c_Software = Nothing
         Try
